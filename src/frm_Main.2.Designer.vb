@@ -1,0 +1,57 @@
+Partial Class frm_Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents b_test_command As Button
+    Friend WithEvents o_mfg_model As ComboBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents device_list As ListBox
+    Friend WithEvents o_access_token As TextBox
+    Friend WithEvents o_device_name_hold As TextBox
+    Friend WithEvents o_device_identification As TextBox
+    Friend WithEvents o_device_mac_address As TextBox
+    Friend WithEvents o_device_type As TextBox
+    Friend WithEvents l_device_manufacturer As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents o_command As ComboBox
+    Friend WithEvents o_command_list As ListBox
+    Friend WithEvents b_save_device As Button
+    Friend WithEvents b_download_device_commands As Button
+    Friend WithEvents o_uuid As TextBox
+    Friend WithEvents o_license_key As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label4 As Label
+    Friend WithEvents o_device_status As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents o_command_line As TextBox
+    Friend WithEvents b_copy_command As Button
+    Friend WithEvents p_device_information As Panel
+    Friend WithEvents Label7 As Label
+    Friend WithEvents p_device_command As Panel
+    Friend WithEvents Label8 As Label
+    Friend WithEvents p_device_status As Panel
+    Friend WithEvents Label9 As Label
+    Friend WithEvents l_key_invalid As Label
+    Friend WithEvents Panel5 As Panel
+    Friend WithEvents o_account_id As TextBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents l_key_valid As Label
+    Friend WithEvents l_key_expired As Label
+    Friend WithEvents o_exe As TextBox
+    Friend WithEvents l_invalid_computer As Label
+    Friend WithEvents b_get_photo As Button
+    Friend WithEvents my_mac_address As TextBox
+    Friend WithEvents o_device_name As ComboBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents o_device_name_selected As TextBox
+    Friend WithEvents b_delete_device As Button
+    Friend WithEvents b_clear As Button
+    Friend WithEvents o_mfg_model_selected As TextBox
+    Friend WithEvents o_mfg_make As ComboBox
+    Friend WithEvents o_ip_password As TextBox
+    Friend WithEvents l_ip_password As Label
+    Friend WithEvents o_ip_address As TextBox
+    Friend WithEvents o_ip_userid As TextBox
+    Friend WithEvents l_ip_userid As Label
+    Friend WithEvents l_ip_address As Label
+End Class

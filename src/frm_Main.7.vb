@@ -1,0 +1,42 @@
+Partial Public Class frm_Main
+    Inherits System.Windows.Forms.Form
+
+    'Class: frm_Main.vb
+    'Project: QualeTor
+
+    'Required by the Windows Form Designer
+    Private _components As System.ComponentModel.IContainer
+
+    ''' <summary>
+    ''' Runs on every text change in o_mfg_model, so once per keystroke.
+    ''' </summary>
+    Private Sub StartCamera_Click(sender As Object, e As EventArgs) Handles o_mfg_model.TextChanged
+        ResolveSelectedModel()
+    End Sub
+
+    Private Sub StopCamera_Click(sender As Object, e As EventArgs) Handles o_ip_address.TextChanged
+        UpdateControlState()
+    End Sub
+
+    Private Sub SaveSnapshot_Click(sender As Object, e As EventArgs) Handles o_device_camera_image.Click
+        Dim sNewFile As String = PRINOFEN_TEMP_FOLDER & Now.Year & Now.Hour & Now.Minute & Now.Second & Now.Millisecond & ".jpg"
+        sNewFile = Application.StartupPath & "\default.jpg"
+        ' Throws if the picture box holds no image yet; each click overwrites the same default.jpg
+        ' beside the executable.
+        o_device_camera_image.Image.Save(sNewFile)
+        Process.Start(sNewFile)
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso _components IsNot Nothing Then
+                _components.Dispose()
+            End If
+        Finally
+            ' Sits in Finally so the base form is disposed even if disposing the components
+            ' throws.
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+End Class
