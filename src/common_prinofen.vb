@@ -17,6 +17,9 @@ Public Class common_prinofen
     Public Shared PRINOFEN_XML_FILE As String
     Public Shared PRINOFEN_XML_DEVICES As String
     Public Shared PRINOFEN_UUID As String
+    ' Local names of the vendor's device catalogue and commands files (OnUpdateClick downloads both).
+    Public Const PRINOFEN_DEVICES_FILE As String = "device_catalogue.xml"
+    Public Const PRINOFEN_COMMANDS_FILE As String = "device_commands.xml"
 
     Public Shared button_background_updated As Color = Color.Red
     Public Shared button_background_normal As Color = System.Drawing.ColorTranslator.FromHtml("#B3B3B3")

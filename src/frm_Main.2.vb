@@ -163,8 +163,6 @@ Partial Public Class frm_Main
     End Sub
 
     Private Sub RunTestCommand(sender As System.Object, e As System.EventArgs) Handles b_test_command.Click
-        Dim transient_xml_filename As String
-
         Dim license_file_contents(9) As String
         Dim license_file_headers(2) As String
         Dim _USER_INPUT As MsgBoxResult
@@ -183,23 +181,7 @@ Partial Public Class frm_Main
                 o_device_status.Text = ""
                 PRINOFEN_STATUS_SW = -1
                 '
-                transient_xml_filename = StringDecoder.DecodeString(31742) & o_device_name.Text & StringDecoder.DecodeString(29550)
-                ' The status file name must be set before RunCommandLine and
-                ' CheckLicenseAndSaveStatus, which writes the status under this name.
-                PRINOFEN_STATUS_FILE_NAME = transient_xml_filename
-                ' This is the same removal list used for the photo name in FetchCameraPhoto. Keep
-                ' both lists in step so a device name is cleaned the same way in both files.
-                PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(19922), "")
-                PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(19256), "")
-                PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(19959), "")
-                PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(19962), "")
-                PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(19894), "")
-                PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(18777), "")
-                PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(19907), "")
-                PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(19879), "")
-                ' Upper-casing comes last so the stored name does not depend on how the device
-                ' name was typed.
-                PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.ToUpper
+                Call SetStatusFileName()
                 '
                 Call RunCommandLine()
                 Call CheckLicenseAndSaveStatus()
@@ -216,7 +198,32 @@ Partial Public Class frm_Main
         Cursor = Cursors.Default
     End Sub
 
-    Private Sub UpdateCommandMode(sender As Object, e As EventArgs)
+    ''' <summary>
+    ''' The status file's name: the device name between two hidden strings, cleaned and upper-cased.
+    ''' </summary>
+    Private Sub SetStatusFileName()
+        Dim transient_xml_filename As String
+
+        transient_xml_filename = StringDecoder.DecodeString(31742) & o_device_name.Text & StringDecoder.DecodeString(29550)
+        ' The status file name must be set before RunCommandLine and
+        ' CheckLicenseAndSaveStatus, which writes the status under this name.
+        PRINOFEN_STATUS_FILE_NAME = transient_xml_filename
+        ' This is the same removal list used for the photo name in FetchCameraPhoto. Keep
+        ' both lists in step so a device name is cleaned the same way in both files.
+        PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(19922), "")
+        PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(19256), "")
+        PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(19959), "")
+        PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(19962), "")
+        PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(19894), "")
+        PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(18777), "")
+        PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(19907), "")
+        PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(19879), "")
+        ' Upper-casing comes last so the stored name does not depend on how the device
+        ' name was typed.
+        PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.ToUpper
+    End Sub
+
+    Private Sub UpdateCommandMode(sender As Object, e As EventArgs) Handles o_mfg_model.SelectedIndexChanged
         Dim row_loop As Integer
 
         If PRINOFEN_CLI_SW = 0 Then

@@ -135,7 +135,7 @@ Partial Public Class frm_Main
             Try
                 Dim xml As New Xml.XmlDocument
                 xml.Load(APPLICATION_XML_FILE_PATH & "\" & PRINOFEN_XML_DEVICES)
-                Dim nodes As Xml.XmlNodeList = xml.GetElementsByTagName("DEVICE")
+                Dim nodes As Xml.XmlNodeList = xml.GetElementsByTagName("device")
                 For Each node As Xml.XmlNode In nodes
                     ' Lets queued window events run while devices load; any handler that runs here
                     ' sees a partly filled grid.
@@ -148,22 +148,22 @@ Partial Public Class frm_Main
                         Dim mfg_model As String = ""
                         For j = 0 To node.ChildNodes.Count - 1
                             System.Windows.Forms.Application.DoEvents()
-                            ' Element names do not match the variables they fill: NODE_NAME goes
-                            ' to command_class, COMMAND_CLASS to node_id, NODE_LOCATION to
-                            ' mfg_make, and NODE_ALLOW_REMOTE_CONTROL to mfg_model. The grid slot
-                            ' each value lands in follows the variable, not the element name.
-                            If node.ChildNodes.Item(j).Name.ToString = "DEVICE_NAME" Then device_name = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
+                            ' Each element goes back into the column save_device_xml wrote it
+                            ' from: ip_address to node_id (5), logon_userid to mfg_make (47),
+                            ' logon_password to mfg_model (48), server_url_path to userid (28) and
+                            ' image_argument to password (29). NODE_NAME is not written.
+                            If node.ChildNodes.Item(j).Name.ToString = "device_name" Then device_name = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
                             If node.ChildNodes.Item(j).Name.ToString = "NODE_NAME" Then command_class = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
-                            If node.ChildNodes.Item(j).Name.ToString = "COMMAND_CLASS" Then node_id = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
-                            If node.ChildNodes.Item(j).Name.ToString = "NODE_LOCATION" Then mfg_make = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
-                            If node.ChildNodes.Item(j).Name.ToString = "NODE_ALLOW_REMOTE_CONTROL" Then mfg_model = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
+                            If node.ChildNodes.Item(j).Name.ToString = "ip_address" Then node_id = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
+                            If node.ChildNodes.Item(j).Name.ToString = "logon_userid" Then mfg_make = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
+                            If node.ChildNodes.Item(j).Name.ToString = "logon_password" Then mfg_model = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
                             ' userid and password are declared outside the loop and never reset. A
-                            ' DEVICE without these elements passes on the previous DEVICE's
+                            ' device without these elements passes on the previous device's
                             ' values, and the remaining outer fields are passed as Nothing.
-                            If node.ChildNodes.Item(j).Name.ToString = "USERID" Then userid = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
-                            If node.ChildNodes.Item(j).Name.ToString = "PASSWORD" Then password = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
+                            If node.ChildNodes.Item(j).Name.ToString = "server_url_path" Then userid = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
+                            If node.ChildNodes.Item(j).Name.ToString = "image_argument" Then password = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
                         Next
-                        osm_general1.add_node_list_record(device_name, node_name, node_location, command_class, node_reference_id, node_id, node_type_string, node_status_value, node_status_text, device_is_hidden, "", "", node_relationship, node_system_subcategory, last_change_date, last_scan_date, previous_status_value, prefix_string, postfix_string, device_mfg_name, device_mfg_id, device_mfg_product_type, device_mfg_product_id, node_customer_category, node_allow_remote_control, device_image_filename, category_image_filename, node_system_category, userid, password, zwave_interview_status, "", web_url, placeholder3, node_active_alert, index_string, cloud_update_flag, offline_flag, send_alert, pending_command, default_value, command_set_parameter_1, command_set_parameter_2, command_set_parameter_3, command_set_parameter_4, command_set_parameter_5, access_token, mfg_make, mfg_model, unique_id, category_enabled, device_enabled, motion_sensitivity, instance_id, scan_delay, pre_search_value, post_search_value, number_value, system_type, record_status_data, record_other_data)
+                        add_node_list_record(device_name, node_name, node_location, command_class, node_reference_id, node_id, node_type_string, node_status_value, node_status_text, device_is_hidden, "", "", node_relationship, node_system_subcategory, last_change_date, last_scan_date, previous_status_value, prefix_string, postfix_string, device_mfg_name, device_mfg_id, device_mfg_product_type, device_mfg_product_id, node_customer_category, node_allow_remote_control, device_image_filename, category_image_filename, node_system_category, userid, password, zwave_interview_status, "", web_url, placeholder3, node_active_alert, index_string, cloud_update_flag, offline_flag, send_alert, pending_command, default_value, command_set_parameter_1, command_set_parameter_2, command_set_parameter_3, command_set_parameter_4, command_set_parameter_5, access_token, mfg_make, mfg_model, unique_id, category_enabled, device_enabled, motion_sensitivity, instance_id, scan_delay, pre_search_value, post_search_value, number_value, system_type, record_status_data, record_other_data)
                         Dim new_item_index = o_device_name.Items.Add(device_name)
                     End If
                 Next

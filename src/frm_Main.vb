@@ -167,13 +167,13 @@ Partial Public Class frm_Main
             Dim m5 As Integer = mainMenu1.MenuItems.Add(FileMenuItem)
             Dim m6 As Integer = mainMenu1.MenuItems.Add(HelpMenuItem)
 
-            ' Handlers are bound by variable, not by caption; for example, "&Support" (html) runs
-            ' OnLicenseMenuClick. Check both when moving items.
+            ' Handlers are bound by variable, not by caption: "&Support" (html) opens the .html page,
+            ' "&License Codes" the license-codes page and "Check License Status" the licence dialog.
             AddHandler nm.Click, New EventHandler(AddressOf Me.OnExitMenuClick)
             AddHandler ho.Click, New EventHandler(AddressOf Me.OnOpenToolClick)
-            AddHandler html.Click, New EventHandler(AddressOf Me.OnLicenseMenuClick)
-            AddHandler license_info.Click, New EventHandler(AddressOf Me.OnWebsiteClick)
-            AddHandler license_check.Click, New EventHandler(AddressOf Me.OnSupportClick)
+            AddHandler html.Click, New EventHandler(AddressOf Me.OnWebsiteClick)
+            AddHandler license_info.Click, New EventHandler(AddressOf Me.OnSupportClick)
+            AddHandler license_check.Click, New EventHandler(AddressOf Me.OnLicenseMenuClick)
             AddHandler p.Click, New EventHandler(AddressOf Me.OnAboutClick)
 
             ' The menu is attached only after every handler is wired.
@@ -218,14 +218,11 @@ Partial Public Class frm_Main
         Dim dialogresult As DialogResult
 
         Try
-            dialogresult = LicenseForm.ShowDialog()
+            dialogresult = frm_License.ShowDialog()
             ' -1 is the active-licence value that the copy and download buttons also require. Data
             ' lists are reloaded only in that case.
             If LICENSE_STATUS = -1 Then
-                read_device_specification_xml()
-                osm_general1.read_node_commands_xml()
-                LoadMakeItems()
-                read_device_xml()
+                LoadLists()
             End If
         Catch ex As Exception
 
@@ -275,11 +272,11 @@ Partial Public Class frm_Main
     ''' <summary>
     ''' Any edit marks the device as unsaved by enabling and recolouring Save.
     ''' </summary>
-    Private Sub OnDeviceEdited(sender As Object, e As EventArgs)
+    Private Sub OnDeviceEdited(sender As Object, e As EventArgs) Handles o_ip_address.TextChanged, o_ip_userid.TextChanged, o_ip_password.TextChanged
         b_save_device.Enabled = True
         b_save_device.BackColor = button_background_updated
     End Sub
-    Private Sub OnSettingsEdited(sender As Object, e As EventArgs)
+    Private Sub OnSettingsEdited(sender As Object, e As EventArgs) Handles o_mfg_make.SelectedIndexChanged
         b_save_device.Enabled = True
         b_save_device.BackColor = button_background_updated
     End Sub

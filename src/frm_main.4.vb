@@ -5,7 +5,7 @@ Partial Public Class frm_Main
 
     'CREATE THE DEVICES XML CONFIG FILE
     Public Sub save_device_xml()
-        ' Rebuilds the per-user devices file from the grid, encrypting every field. Errors are
+        ' Rebuilds the devices file from the grid, encrypting every field. Errors are
         ' logged and never raised to the caller.
         Try
             Dim m As String = CStr(Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Count)
@@ -13,7 +13,7 @@ Partial Public Class frm_Main
             ' contents. This also applies when a delete leaves a single row.
             If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Count > 1 Then
                 Try
-                    Dim newXmlFile As String = soltazo_public_variables.APPLICATION_XML_FILE_PATH & soltazo_common_general_variables.USER_PROFILE_NAME & common_prinofen.PRINOFEN_XML_DEVICES
+                    Dim newXmlFile As String = osm_public_variables.APPLICATION_XML_FILE_PATH & "\" & common_prinofen.PRINOFEN_XML_DEVICES
                     ' With no encoding given, XmlTextWriter writes UTF-8. The file is created
                     ' or overwritten, so the whole device list is rewritten on each save.
                     Dim writeXML As System.Xml.XmlTextWriter = New System.Xml.XmlTextWriter(newXmlFile, Nothing)
@@ -22,7 +22,7 @@ Partial Public Class frm_Main
                     writeXML.WriteStartDocument()
                     writeXML.WriteStartElement("devices")
                     writeXML.WriteStartAttribute("user_profile_name")
-                    writeXML.WriteString(soltazo_common_general_variables.USER_PROFILE_NAME)
+                    writeXML.WriteString(osm_public_variables.USER_PROFILE_NAME)
                     writeXML.WriteEndAttribute()
                     Dim vd As String
                     vd = ""
@@ -40,8 +40,9 @@ Partial Public Class frm_Main
                                         ' Each field is encrypted on its own with the same
                                         ' shared settings. Empty values are encrypted too, so
                                         ' every device element carries all six children.
-                                        ' Columns used: 0 name, 47 user id, 48 password, 5
-                                        ' address, 28 server path, 29 image argument.
+                                        ' Columns used: 0 name, 47 make, 48 model, 5 address,
+                                        ' 28 user id, 29 password; read_device_xml reads
+                                        ' each back into the same column.
                                         writeXML.WriteStartElement("device")
                                         If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list(0, y).Value = "" Then
                                             writeXML.WriteElementString("device_name", RijndaelSimple.Encrypt("", encryption_variables.passPhrase, encryption_variables.saltValue, encryption_variables.hashAlgorithm, encryption_variables.passwordIterations, encryption_variables.initVector, encryption_variables.keySize))
@@ -75,15 +76,15 @@ Partial Public Class frm_Main
                                         End If
                                         writeXML.WriteEndElement()
                                     Catch ex As Exception
-                                        soltazo_general1.log("", "problem writing camera to xml")
+                                        osm_general1.log("", "problem writing camera to xml")
                                     End Try
                                 Else
-                                    soltazo_general1.log("", "(2) delete device : " & Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list(0, y).Value)
+                                    osm_general1.log("", "(2) delete device : " & Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list(0, y).Value)
                                 End If
                             End If
                         Next
                     Catch ex As Exception
-                        soltazo_general1.log("", "problem writing camera list to xml")
+                        osm_general1.log("", "problem writing camera list to xml")
                     End Try
                     ' The root element is closed even if the row loop failed, so the document
                     ' is still ended before the file is closed.
@@ -95,12 +96,12 @@ Partial Public Class frm_Main
                     ' an exception.
                     o_device_name_selected.Text = o_device_name.Text
                 Catch exc As Exception
-                    soltazo_general1.log("", "problem writing xml to file")
+                    osm_general1.log("", "problem writing xml to file")
                     Threading.Thread.Sleep(500)
                 End Try
             End If
         Catch ex As Exception
-            soltazo_general1.log("", "issue with cam.." & ex.ToString)
+            osm_general1.log("", "issue with cam.." & ex.ToString)
         End Try
     End Sub
 
