@@ -19,7 +19,7 @@ Partial Public Class frm_Main
         Dim device_name As String = ""
         Dim command_name As String = ""
 
-        APPLICATION_XML_FILE_PATH = Application.StartupPath
+        APPLICATION_XML_FILE_PATH = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("\"c, "/"c)
         PRINOFEN_XML_FILE = "settings.xml"
         PRINOFEN_XML_DEVICES = "cameras.xml"
         PRINOFEN_PHOTO_FOLDER = APPLICATION_XML_FILE_PATH & "\photos\"
