@@ -63,6 +63,8 @@ Partial Public Class frm_Main
                                 response = get_image_stream(snapshot_url)
                                 imageBitMap = System.Drawing.Bitmap.FromStream(response.GetResponseStream())
                                 o_device_camera_image.Image = imageBitMap
+                                ' Closing the response frees its connection for the next request.
+                                response.Close()
 
                                 photo_datetime = Now
                                 ' A component whose text has one character gets the prefix string,

@@ -22,8 +22,8 @@ Partial Public Class frm_Main
         APPLICATION_XML_FILE_PATH = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("\"c, "/"c)
         PRINOFEN_XML_FILE = "settings.xml"
         PRINOFEN_XML_DEVICES = "cameras.xml"
-        PRINOFEN_PHOTO_FOLDER = APPLICATION_XML_FILE_PATH & "\photos\"
-        PRINOFEN_TEMP_FOLDER = APPLICATION_XML_FILE_PATH & "\temp\"
+        PRINOFEN_PHOTO_FOLDER = Path.Combine(APPLICATION_XML_FILE_PATH, "photos") & Path.DirectorySeparatorChar
+        PRINOFEN_TEMP_FOLDER = Path.Combine(APPLICATION_XML_FILE_PATH, "temp") & Path.DirectorySeparatorChar
         Directory.CreateDirectory(PRINOFEN_PHOTO_FOLDER)
         Directory.CreateDirectory(PRINOFEN_TEMP_FOLDER)
 
