@@ -15,8 +15,7 @@ Public Class CatalogueTests
     Public Sub A_command_mode_model_lists_its_commands_and_a_photo_mode_model_keeps_them_off()
         Run(Sub()
                 Dim window As frm_Main = NewWindow()
-                window.o_mfg_make.SelectedItem = "Acme"
-                window.o_mfg_model.SelectedItem = "Dome 200"
+                EnterCamera(window, "Porch", "Acme", "Dome 200", StandIn)
                 Assert.True(window.o_command.Enabled)
                 Assert.Equal({"camera light on", "camera reboot", "camera unknown"}, window.o_command.Items.Cast(Of String).ToArray())
                 window.o_mfg_model.SelectedItem = "Bullet 100"
