@@ -49,8 +49,8 @@ Partial Public Class frm_Main
                 ' placeholder3 is not placed anywhere.
                 Dim newRow As String() = New String() {device_name, node_name, node_location, command_class, node_reference_id, node_id, node_type_string, node_status_value, node_status_text, device_is_hidden, "", "", node_relationship, node_system_subcategory, last_change_date, last_scan_date, previous_status_value, prefix_string, postfix_string, device_mfg_name, device_mfg_id, device_mfg_product_type, device_mfg_product_id, node_customer_category, node_allow_remote_control, device_image_filename, category_image_filename, node_system_category, userid, password, zwave_interview_status, dashboard_value_display, web_url, placeholder1, node_active_alert, index_string, cloud_update_flag, offline_flag, send_alert, pending_command, default_value, command_set_parameter_1, command_set_parameter_2, command_set_parameter_3, command_set_parameter_4, command_set_parameter_5, access_token, mfg_make, mfg_model, unique_id, category_enabled, device_enabled, motion_sensitivity, instance_id, scan_delay, pre_search_value, post_search_value, number_value, system_type, record_status_data, record_other_data}
                 Dim q2 = Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Add(newRow)
-                ' Adds the panel's name text to the combo, not the device_name argument.
-                Dim rt2 = Resources.AppHost.ContentPanel.DeviceInfoPanel.o_device_name.Items.Add(Resources.AppHost.ContentPanel.DeviceInfoPanel.o_device_name.Text)
+                ' Adds the new name to the Device ID list; on Save it is the panel's name text.
+                Dim rt2 = Resources.AppHost.ContentPanel.DeviceInfoPanel.o_device_name.Items.Add(device_name)
             End If
             Dim total_rows2 As Integer = Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Count
         Catch ex As Exception
@@ -129,6 +129,7 @@ Partial Public Class frm_Main
         ' The grid is cleared once, before the retries, so rows added by a failed attempt are
         ' still there when the next attempt starts.
         Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Clear()
+        o_device_name.Items.Clear()
 
 
         For i = 1 To 5
@@ -164,7 +165,6 @@ Partial Public Class frm_Main
                             If node.ChildNodes.Item(j).Name.ToString = "image_argument" Then password = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
                         Next
                         add_node_list_record(device_name, node_name, node_location, command_class, node_reference_id, node_id, node_type_string, node_status_value, node_status_text, device_is_hidden, "", "", node_relationship, node_system_subcategory, last_change_date, last_scan_date, previous_status_value, prefix_string, postfix_string, device_mfg_name, device_mfg_id, device_mfg_product_type, device_mfg_product_id, node_customer_category, node_allow_remote_control, device_image_filename, category_image_filename, node_system_category, userid, password, zwave_interview_status, "", web_url, placeholder3, node_active_alert, index_string, cloud_update_flag, offline_flag, send_alert, pending_command, default_value, command_set_parameter_1, command_set_parameter_2, command_set_parameter_3, command_set_parameter_4, command_set_parameter_5, access_token, mfg_make, mfg_model, unique_id, category_enabled, device_enabled, motion_sensitivity, instance_id, scan_delay, pre_search_value, post_search_value, number_value, system_type, record_status_data, record_other_data)
-                        Dim new_item_index = o_device_name.Items.Add(device_name)
                     End If
                 Next
 

@@ -360,10 +360,10 @@ Partial Public Class frm_Main
             If o_device_name.Text <> "" And o_mfg_make.Text <> "" And o_mfg_model.Text <> "" And o_ip_address.Text <> "" Then
                 Dim executable_name As String = ""
 
-                executable_name = input_must_be_enclosed_in_quotes + System.Diagnostics.Process.GetCurrentProcess().MainModule.FileName.ToLower() + input_must_be_enclosed_in_quotes
+                executable_name = input_must_be_enclosed_in_quotes + Application.ExecutablePath + input_must_be_enclosed_in_quotes
                 ' Format: Q + path + Q + " -devicename:" + Q + name + Q + " -command:" + Q +
-                ' command + Q, where Q is input_must_be_enclosed_in_quotes. The executable path is
-                ' lower-cased.
+                ' command + Q, where Q is input_must_be_enclosed_in_quotes. The path is the program's own
+                ' file as it is written (under Mono the process is the runtime).
                 o_command_line.Text = executable_name + " -devicename:" + input_must_be_enclosed_in_quotes + o_device_name.Text + input_must_be_enclosed_in_quotes + " -command:" + input_must_be_enclosed_in_quotes + o_command.Text + input_must_be_enclosed_in_quotes
 
                 b_copy_command.Enabled = True

@@ -47,7 +47,7 @@ Public Class CatalogueTests
                 EnterCamera(window, "Front Door", "Acme", "Dome 200", StandIn)
                 window.o_command.Text = "camera reboot"
                 Dim q As String = input_must_be_enclosed_in_quotes
-                Assert.Equal(q & Process.GetCurrentProcess().MainModule.FileName.ToLower() & q & " -devicename:" & q & "Front Door" & q & " -command:" & q & "camera reboot" & q, window.o_command_line.Text)
+                Assert.Equal(q & Application.ExecutablePath & q & " -devicename:" & q & "Front Door" & q & " -command:" & q & "camera reboot" & q, window.o_command_line.Text)
                 window.o_ip_address.Text = ""
                 Assert.Equal("", window.o_command_line.Text)
                 Assert.False(window.b_copy_command.Enabled)

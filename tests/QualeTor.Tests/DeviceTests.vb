@@ -19,11 +19,10 @@ Public Class DeviceTests
                 window.Dispose()
 
                 Dim fresh As New frm_Main
-                DeviceDataSet.o_node_list.Rows.Clear()
                 fresh.read_device_xml()
                 Assert.Equal({"Front Door|10.0.0.5|admin|secret|Acme|Dome 200", "Porch|10.0.0.6|guest|pw|Northwind|Cube 1"}, SavedFields())
-                Assert.Contains("Front Door", fresh.o_device_name.Items.Cast(Of String))
-                Assert.Contains("Porch", fresh.o_device_name.Items.Cast(Of String))
+                fresh.read_device_xml()
+                Assert.Equal({"Front Door", "Porch"}, fresh.o_device_name.Items.Cast(Of String).ToArray())
 
                 fresh.o_device_name.SelectedItem = "Porch"
                 Assert.Equal({"Northwind", "Cube 1", "10.0.0.6", "guest", "pw"}, {fresh.o_mfg_make.Text, fresh.o_mfg_model.Text, fresh.o_ip_address.Text, fresh.o_ip_userid.Text, fresh.o_ip_password.Text})
