@@ -79,4 +79,18 @@ Public Class CatalogueTests
                 window.Dispose()
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub The_device_specification_file_fills_one_row_of_37_values_per_element()
+        Run(Sub()
+                Dim window As frm_Main = NewWindow(behind_licence:=False)
+                Dim d As Func(Of Integer, String) = AddressOf StringDecoder.DecodeString
+                File.WriteAllText(Path.Combine(APPLICATION_XML_FILE_PATH, d(34266)), "<list><" & d(33538) & "><" & d(34398) & ">2026-12-01</" & d(34398) & "><" & d(343) & ">Acme</" & d(343) & "><" & d(35320) & ">none</" & d(35320) & "></" & d(33538) & "></list>")
+                window.read_device_specification_xml()
+                File.Delete(Path.Combine(APPLICATION_XML_FILE_PATH, d(34266)))
+                Assert.Equal(2, DeviceDataSet.o_device_specification.Rows.Count)
+                Assert.Equal({"2026-12-01", "Acme", "none"}, {DeviceDataSet.o_device_specification(0, 0).Value, DeviceDataSet.o_device_specification(1, 0).Value, DeviceDataSet.o_device_specification(35, 0).Value})
+                window.Dispose()
+            End Sub)
+    End Sub
 End Class
