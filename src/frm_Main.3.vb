@@ -126,8 +126,8 @@ Partial Public Class frm_Main
         ' this method throws before anything loads.
         Dim selected_device_name As String = Resources.AppHost.ContentPanel.DeviceDataSet.o_finger.Item(1, 0).Value
 
-        ' The grid is cleared once, before the retries, so rows added by a failed attempt are
-        ' still there when the next attempt starts.
+        ' The grid and the Device ID list are cleared once, before the retries, so rows added
+        ' by a failed attempt are still there when the next attempt starts.
         Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Clear()
         o_device_name.Items.Clear()
 
