@@ -56,10 +56,7 @@ Partial Public Class frm_Main
                                 device_ip_address = o_ip_address.Text
                                 userid = o_ip_userid.Text
                                 password = o_ip_password.Text
-                                ' Replacements run one after another on the result, so text
-                                ' inserted for the address or user id is searched again by the
-                                ' later placeholders.
-                                snapshot_url = o_camera_url.Text.Replace(StringDecoder.DecodeString(32862), device_ip_address).Replace(StringDecoder.DecodeString(32622), userid).Replace(StringDecoder.DecodeString(32635), password)
+                                snapshot_url = FillCameraPlaceholders(o_camera_url.Text, device_ip_address, userid, password)
                                 response = get_image_stream(snapshot_url)
                                 imageBitMap = System.Drawing.Bitmap.FromStream(response.GetResponseStream())
                                 o_device_camera_image.Image = imageBitMap
@@ -142,6 +139,15 @@ Partial Public Class frm_Main
         ' of those cases.
         Cursor = Cursors.Default
     End Sub
+
+    ''' <summary>
+    ''' Fills a camera URL template's address, user and password placeholders.
+    ''' </summary>
+    Private Function FillCameraPlaceholders(ByVal template As String, ByVal device_ip_address As String, ByVal userid As String, ByVal password As String) As String
+        ' Replacements run one after another on the result, so text inserted for the address or
+        ' user id is searched again by the later placeholders.
+        Return template.Replace(StringDecoder.DecodeString(32862), device_ip_address).Replace(StringDecoder.DecodeString(32622), userid).Replace(StringDecoder.DecodeString(32635), password)
+    End Function
 
     ''' <summary>
     ''' Only with a valid licence is the upper-cased status text written to

@@ -85,7 +85,7 @@ Partial Public Class frm_Main
         If command_url = "" Then
             Call FetchCameraPhoto()
         Else
-            command_url = command_url.Replace(StringDecoder.DecodeString(32862), o_ip_address.Text).Replace(StringDecoder.DecodeString(32622), o_ip_userid.Text).Replace(StringDecoder.DecodeString(32635), o_ip_password.Text)
+            command_url = FillCameraPlaceholders(command_url, o_ip_address.Text, o_ip_userid.Text, o_ip_password.Text)
             Dim reply As Object = get_url_content(command_url, "rest")
             If reply Is Nothing OrElse reply = "Error " Then
                 o_device_status.Text = StringDecoder.DecodeString(32885)
