@@ -126,14 +126,17 @@ Partial Public Class frm_Main
         ' this method throws before anything loads.
         Dim selected_device_name As String = Resources.AppHost.ContentPanel.DeviceDataSet.o_finger.Item(1, 0).Value
 
-        ' The grid and the Device ID list are cleared once, before the retries, so rows added
-        ' by a failed attempt are still there when the next attempt starts.
-        Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Clear()
-        o_device_name.Items.Clear()
-
+        ' The selected name is set aside while the file loads, so that add_node_list_record adds
+        ' every device instead of updating the selected device's row with the panel's values.
+        Dim selected_name As String = o_device_name_selected.Text
+        o_device_name_selected.Text = ""
 
         For i = 1 To 5
             Try
+                ' The grid and the Device ID list are cleared at each attempt, so rows added by a
+                ' failed attempt are gone when the next attempt starts.
+                Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Clear()
+                o_device_name.Items.Clear()
                 Dim xml As New Xml.XmlDocument
                 xml.Load(APPLICATION_XML_FILE_PATH & "\" & PRINOFEN_XML_DEVICES)
                 Dim nodes As Xml.XmlNodeList = xml.GetElementsByTagName("device")
@@ -147,6 +150,8 @@ Partial Public Class frm_Main
                         Dim node_id As String = ""
                         Dim mfg_make As String = ""
                         Dim mfg_model As String = ""
+                        userid = ""
+                        password = ""
                         For j = 0 To node.ChildNodes.Count - 1
                             System.Windows.Forms.Application.DoEvents()
                             ' Each element goes back into the column save_device_xml wrote it
@@ -158,9 +163,9 @@ Partial Public Class frm_Main
                             If node.ChildNodes.Item(j).Name.ToString = "ip_address" Then node_id = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
                             If node.ChildNodes.Item(j).Name.ToString = "logon_userid" Then mfg_make = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
                             If node.ChildNodes.Item(j).Name.ToString = "logon_password" Then mfg_model = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
-                            ' userid and password are declared outside the loop and never reset. A
-                            ' device without these elements passes on the previous device's
-                            ' values, and the remaining outer fields are passed as Nothing.
+                            ' userid and password are reset for each device, so a device without
+                            ' these elements gets empty ones; the remaining outer fields are passed
+                            ' as Nothing.
                             If node.ChildNodes.Item(j).Name.ToString = "server_url_path" Then userid = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
                             If node.ChildNodes.Item(j).Name.ToString = "image_argument" Then password = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
                         Next
@@ -172,13 +177,14 @@ Partial Public Class frm_Main
                 ' retries.
                 Exit For
             Catch ex As Exception
-                osm_general1.log("", "frm_Main:read_device_xml:attempt=" & i & ":error:")
+                osm_general1.log("", "frm_Main:read_device_xml:attempt=" & i & ":error:" & ex.ToString)
                 ' If loading, or any Decrypt call, throws, the rest of the file is abandoned and
                 ' the next attempt re-reads it from the start. Five failures add about 2.5 s of
                 ' sleeping on the UI thread.
                 System.Threading.Thread.Sleep(500)
             End Try
         Next
+        o_device_name_selected.Text = selected_name
         osm_general1.log("", "frm_Main:read_device_xml:last_retry_completed=" & last_retry_completed)
         osm_general1.log("", "frm_Main:read_device_xml:retries_completed=" & retries_completed)
 

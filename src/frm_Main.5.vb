@@ -11,8 +11,9 @@ Partial Public Class frm_Main
     Inherits Form
 
     ''' <summary>
-    ''' Only "rest" and "rest_bin" fetch anything; other categories return Nothing. Because url is
-    ''' ByRef, the rtsp rewrite below also reaches the caller.
+    ''' Only "rest" and "rest_bin" fetch anything; other categories return Nothing. "rest_bin" keeps
+    ''' each byte as one character (ISO-8859-1). Because url is ByRef, the token rewrite below also
+    ''' reaches the caller.
     ''' </summary>
     Function get_url_content(ByRef url, ByRef category) As Object
         Dim urlResponse As String
@@ -36,7 +37,7 @@ Partial Public Class frm_Main
                         rest_auth = rest_auth.Substring(0, rest_auth.ToString.ToUpper.IndexOf("/CV"))
                         rest_auth = rest_auth.Replace("/", "")
                         rest_auth = rest_auth.Substring(0, rest_auth.ToString.ToUpper.IndexOf("&"))
-                        url = "rtsp://" & url.Substring(url.ToString.ToUpper.IndexOf("/CV") + 1)
+                        url = New Uri(url).Scheme & "://" & url.Substring(url.ToString.ToUpper.IndexOf("/CV") + 1)
                     End If
 
                     ' The first attempt sends the header itself and the second uses a credential
@@ -78,8 +79,9 @@ Partial Public Class frm_Main
                             End If
                             response = request.GetResponse()
                             Application.DoEvents()
-                            Dim sr As New StreamReader(response.GetResponseStream)
+                            Dim sr As New StreamReader(response.GetResponseStream, If(category = "rest_bin", System.Text.Encoding.GetEncoding(28591), System.Text.Encoding.UTF8), category <> "rest_bin")
                             urlResponse = sr.ReadToEnd
+                            response.Close()
                             Exit For
 
                         Catch ex As Exception

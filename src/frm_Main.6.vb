@@ -21,10 +21,6 @@ Partial Public Class frm_Main
         ' id changes what is read.
         Dim filename As String = Resources.StringDecoder.DecodeString(34266)
 
-        ' The table is cleared only here, once per call, not at the start of each attempt inside
-        ' the loop below.
-        Resources.AppHost.ContentPanel.DeviceDataSet.o_device_specification.Rows.Clear()
-
         ' FCount runs 1 to 5 and is used only for the attempt number in the log messages.
         For FCount = 1 To 5
 
@@ -36,6 +32,9 @@ Partial Public Class frm_Main
 
             Try
 
+                ' The table is cleared at the start of each attempt, so rows added by a failed
+                ' attempt are gone when the next one starts.
+                Resources.AppHost.ContentPanel.DeviceDataSet.o_device_specification.Rows.Clear()
                 Dim doc As XmlDocument = New XmlDocument()
                 ' The document is loaded again from disk on every attempt, so a file that could
                 ' not be opened or parsed on one attempt is read afresh on the next.

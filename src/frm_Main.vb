@@ -85,8 +85,8 @@ Partial Public Class frm_Main
         Dim i As Integer
         Dim i1 As Integer
 
-        ' Any exception is swallowed. A failure after the Clear below leaves o_command partly or
-        ' fully empty.
+        ' Any exception is swallowed. A failure after the Clears below leaves o_command and
+        ' o_command_list partly or fully empty.
         Try
             For i = 0 To device_list.Items.Count - 1
                 s = device_list.Items(i).Split("|")
@@ -101,6 +101,7 @@ Partial Public Class frm_Main
             Next i
 
             o_command.Items.Clear()
+            o_command_list.Items.Clear()
 
             Call osm_general1.get_operand_and_commands(o_mfg_make.Text, o_mfg_model.Text, "ACTIVITY.SETUP", command_name, command_line, command_options)
 
@@ -352,8 +353,21 @@ Partial Public Class frm_Main
         Dim camera_option5 As String
         Dim camera_option6 As String
 
-        ' The command line and button states change only when both switches are 0. The camera URL
-        ' refresh at the end runs regardless.
+        ' The camera URL refresh comes first and runs regardless. The command line and button
+        ' states change only when both switches are 0.
+        If o_mfg_make.Text <> "" And o_mfg_model.Text <> "" Then
+            ' Of all the outputs, only camera_url is used here.
+            Call osm_general1.get_camera_info(o_mfg_make.Text, o_mfg_model.Text, camera_name, camera_type,
+                                  camera_url, camera_provider_userid, camera_provider_password, camera_provider_ipaddress,
+                                  camera_provider_token, camera_default_userid, camera_default_password, camera_default_device_ipaddress,
+                                  camera_default_operating_system_devicename, camera_communications, camera_device_connection, camera_osa,
+                                  camera_operating_system, camera_directories, camera_device_port, camera_image_url,
+                                  camera_make, camera_model, camera_default_devicename, camera_option1,
+                                  camera_option2, camera_option3, camera_option4, camera_option5, camera_option6)
+
+            o_camera_url.Text = camera_url
+        End If
+
         If PRINOFEN_CLI_SW = 0 And LOAD_SW = 0 Then
             ' All four fields must be filled, or the output, the photo and the credential fields
             ' are cleared and disabled.
@@ -371,8 +385,7 @@ Partial Public Class frm_Main
                 b_get_photo.Enabled = True
 
                 ' Credentials are needed only when the camera URL contains "username=" or
-                ' "password=". This check reads o_camera_url before it is refreshed below, so it
-                ' sees the URL of the previous selection.
+                ' "password=". The URL was refreshed above for the current make and model.
                 If o_camera_url.Text.IndexOf("username=") = -1 And o_camera_url.Text.IndexOf("password=") = -1 Then
                     o_ip_userid.Enabled = False
                     o_ip_password.Enabled = False
@@ -391,19 +404,6 @@ Partial Public Class frm_Main
                 o_ip_userid.Enabled = False
                 o_ip_password.Enabled = False
             End If
-        End If
-
-        If o_mfg_make.Text <> "" And o_mfg_model.Text <> "" Then
-            ' Of all the outputs, only camera_url is used here.
-            Call osm_general1.get_camera_info(o_mfg_make.Text, o_mfg_model.Text, camera_name, camera_type,
-                                  camera_url, camera_provider_userid, camera_provider_password, camera_provider_ipaddress,
-                                  camera_provider_token, camera_default_userid, camera_default_password, camera_default_device_ipaddress,
-                                  camera_default_operating_system_devicename, camera_communications, camera_device_connection, camera_osa,
-                                  camera_operating_system, camera_directories, camera_device_port, camera_image_url,
-                                  camera_make, camera_model, camera_default_devicename, camera_option1,
-                                  camera_option2, camera_option3, camera_option4, camera_option5, camera_option6)
-
-            o_camera_url.Text = camera_url
         End If
     End Sub
     Private Sub OnCopyCommandClick(sender As Object, e As EventArgs) Handles b_copy_command.Click

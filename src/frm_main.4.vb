@@ -9,9 +9,9 @@ Partial Public Class frm_Main
         ' logged and never raised to the caller.
         Try
             Dim m As String = CStr(Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Count)
-            ' With one row or none nothing is written, so the file on disk keeps its previous
-            ' contents. This also applies when a delete leaves a single row.
-            If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Count > 1 Then
+            ' Written whenever the grid has a row, its new-row placeholder included, so a delete
+            ' that leaves no device writes an empty list.
+            If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Count > 0 Then
                 Try
                     Dim newXmlFile As String = osm_public_variables.APPLICATION_XML_FILE_PATH & "\" & common_prinofen.PRINOFEN_XML_DEVICES
                     ' With no encoding given, XmlTextWriter writes UTF-8. The file is created

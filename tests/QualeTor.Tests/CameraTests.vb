@@ -26,6 +26,8 @@ Public Class CameraTests
                 Invoke(window, "OnPhotoRequestClick")
                 Assert.Equal(StringDecoder.DecodeString(32885), window.o_device_status.Text)
                 Assert.Null(window.o_device_camera_image.Image)
+                ' A click on the empty picture saves nothing and does not fail.
+                Invoke(window, "SaveSnapshot_Click")
                 window.Dispose()
             End Sub)
     End Sub
@@ -36,9 +38,18 @@ Public Class CameraTests
                 Dim window As frm_Main = NewWindow()
                 EnterCamera(window, "Front Door", "Acme", "Dome 200", StandIn, "admin", "secret")
                 window.o_command.Text = "camera reboot"
-                Invoke(window, "RunCommandLine")
-                Assert.Equal(StringDecoder.DecodeString(32849), window.o_device_status.Text)
+                ' Each answer is closed, so a third command to the same camera still gets through.
+                For attempt = 1 To 3
+                    window.o_device_status.Text = ""
+                    Invoke(window, "RunCommandLine")
+                    Assert.Equal(StringDecoder.DecodeString(32849), window.o_device_status.Text)
+                Next
                 Assert.Null(window.o_device_camera_image.Image)
+                ' A token in the URL is sent as sign-in, and the rest of the URL keeps its scheme.
+                Assert.Equal("OK token", window.get_url_content("http://" & StandIn & "/x?token=admin:secret&/cv.camera.example/cgi/token", "rest"))
+                ' rest_bin keeps every byte of a binary answer.
+                Dim photo As String = window.get_url_content("http://" & StandIn & "/snapshot.jpg", "rest_bin")
+                Assert.Equal(320, System.Drawing.Image.FromStream(New MemoryStream(System.Text.Encoding.GetEncoding(28591).GetBytes(photo))).Width)
                 window.o_command.Text = "camera unknown"
                 Invoke(window, "RunCommandLine")
                 Assert.Equal(StringDecoder.DecodeString(32885), window.o_device_status.Text)

@@ -21,6 +21,16 @@ Public Class CatalogueTests
                 window.o_mfg_model.SelectedItem = "Bullet 100"
                 Assert.False(window.o_command.Enabled)
                 Assert.True(window.b_get_photo.Enabled)
+
+                ' Another model's command of the same name runs that model's line.
+                Dim catalogue As String = Path.Combine(APPLICATION_XML_FILE_PATH, PRINOFEN_DEVICES_FILE)
+                File.WriteAllText(catalogue, File.ReadAllText(catalogue).Replace("</node_commands>", "<node_command><key>5</key><activity>Get Cameras List</activity><make>Northwind</make><model>Cube 2</model><node_mode>S33330_</node_mode></node_command>" &
+                                  "<node_command><key>6</key><activity>ACTIVITY.SETUP</activity><make>Northwind</make><model>Cube 2</model><command_line>camera reboot|http://S32862_/cgi/restart</command_line></node_command></node_commands>"))
+                osm_general1.read_node_commands_xml()
+                EnterCamera(window, "Porch", "Acme", "Dome 200", StandIn)
+                EnterCamera(window, "Porch", "Northwind", "Cube 2", StandIn)
+                window.o_command.Text = "camera reboot"
+                Assert.Equal("http://S32862_/cgi/restart", Invoke(window, "GetSelectedCommand"))
                 window.Dispose()
             End Sub)
     End Sub

@@ -26,6 +26,21 @@ Public Class DeviceTests
 
                 fresh.o_device_name.SelectedItem = "Porch"
                 Assert.Equal({"Northwind", "Cube 1", "10.0.0.6", "guest", "pw"}, {fresh.o_mfg_make.Text, fresh.o_mfg_model.Text, fresh.o_ip_address.Text, fresh.o_ip_userid.Text, fresh.o_ip_password.Text})
+
+                ' A reload while the first camera is selected keeps the cameras after it.
+                fresh.o_device_name.SelectedItem = "Front Door"
+                fresh.read_device_xml()
+                Assert.Equal({"Front Door|10.0.0.5|admin|secret|Acme|Dome 200", "Porch|10.0.0.6|guest|pw|Northwind|Cube 1"}, SavedFields())
+
+                ' A camera saved without user and password does not take the previous camera's.
+                Dim cameras As New Xml.XmlDocument
+                cameras.Load(Path.Combine(APPLICATION_XML_FILE_PATH, PRINOFEN_XML_DEVICES))
+                For Each element In {"server_url_path", "image_argument"}
+                    cameras.GetElementsByTagName("device")(1).RemoveChild(cameras.GetElementsByTagName(element)(1))
+                Next
+                cameras.Save(Path.Combine(APPLICATION_XML_FILE_PATH, PRINOFEN_XML_DEVICES))
+                fresh.read_device_xml()
+                Assert.Equal("Porch|10.0.0.6|||Northwind|Cube 1", SavedFields()(1))
                 fresh.Dispose()
             End Sub)
     End Sub
@@ -46,6 +61,16 @@ Public Class DeviceTests
             End Sub)
     End Sub
 
+    ' Delete, answered Yes.
+    Private Sub DeleteAfterItsYes(ByVal window As frm_Main)
+        DialogAnswer = DialogResult.Yes
+        Try
+            Invoke(window, "DeleteDeviceClicked")
+        Finally
+            DialogAnswer = DialogResult.OK
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Delete_after_its_yes_removes_the_camera_from_the_list_and_the_file_and_clears_the_form()
         Run(Sub()
@@ -55,12 +80,7 @@ Public Class DeviceTests
                 Invoke(window, "NewDeviceClicked")
                 EnterCamera(window, "Porch", "Acme", "Bullet 100", "10.0.0.6")
                 Invoke(window, "SaveDevice")
-                DialogAnswer = DialogResult.Yes
-                Try
-                    Invoke(window, "DeleteDeviceClicked")
-                Finally
-                    DialogAnswer = DialogResult.OK
-                End Try
+                DeleteAfterItsYes(window)
                 Assert.Equal({"Do you really want to delete this device ?"}, Dialogs.ToArray())
                 Assert.Equal({"Front Door|10.0.0.5|||Acme|Dome 200"}, SavedFields())
                 Assert.DoesNotContain("Porch", window.o_device_name.Items.Cast(Of String))
@@ -69,6 +89,12 @@ Public Class DeviceTests
                 DeviceDataSet.o_node_list.Rows.Clear()
                 window.read_device_xml()
                 Assert.Equal({"Front Door|10.0.0.5|||Acme|Dome 200"}, SavedFields())
+
+                ' Deleting the last camera empties the file too.
+                window.o_device_name.SelectedItem = "Front Door"
+                DeleteAfterItsYes(window)
+                window.read_device_xml()
+                Assert.Empty(SavedFields())
                 window.Dispose()
             End Sub)
     End Sub
