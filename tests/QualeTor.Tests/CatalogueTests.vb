@@ -27,7 +27,6 @@ Public Class CatalogueTests
                 File.WriteAllText(catalogue, File.ReadAllText(catalogue).Replace("</node_commands>", "<node_command><key>5</key><activity>Get Cameras List</activity><make>Northwind</make><model>Cube 2</model><node_mode>S33330_</node_mode></node_command>" &
                                   "<node_command><key>6</key><activity>ACTIVITY.SETUP</activity><make>Northwind</make><model>Cube 2</model><command_line>camera reboot|http://S32862_/cgi/restart</command_line></node_command></node_commands>"))
                 osm_general1.read_node_commands_xml()
-                EnterCamera(window, "Porch", "Acme", "Dome 200", StandIn)
                 EnterCamera(window, "Porch", "Northwind", "Cube 2", StandIn)
                 window.o_command.Text = "camera reboot"
                 Assert.Equal("http://S32862_/cgi/restart", Invoke(window, "GetSelectedCommand"))
