@@ -109,7 +109,7 @@ Partial Public Class frm_Main
     ''' Fires on every text change, typed or selected, so the save button is marked as pending
     ''' even when no other field changed.
     ''' </summary>
-    Private Sub OnDeviceEdited2(sender As System.Object, e As System.EventArgs) Handles o_device_name.TextChanged
+    Private Sub OnDeviceNameEdited(sender As System.Object, e As System.EventArgs) Handles o_device_name.TextChanged
         LoadSelectedDevice()
         b_save_device.Enabled = True
         b_save_device.BackColor = common_prinofen.button_background_updated

@@ -10,11 +10,11 @@ Partial Public Class frm_Main
     ''' <summary>
     ''' Runs on every text change in o_mfg_model, so once per keystroke.
     ''' </summary>
-    Private Sub StartCamera_Click(sender As Object, e As EventArgs) Handles o_mfg_model.TextChanged
+    Private Sub OnModelTextChanged(sender As Object, e As EventArgs) Handles o_mfg_model.TextChanged
         ResolveSelectedModel()
     End Sub
 
-    Private Sub StopCamera_Click(sender As Object, e As EventArgs) Handles o_ip_address.TextChanged
+    Private Sub OnIpAddressChanged(sender As Object, e As EventArgs) Handles o_ip_address.TextChanged
         UpdateControlState()
     End Sub
 

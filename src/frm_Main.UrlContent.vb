@@ -62,19 +62,17 @@ Partial Public Class frm_Main
                                         ' this attempt.
                                         authorization_array = rest_auth.Split(New Char() {":"c})
 
-                                        Dim testUri As New Uri(url.ToString)
+                                        Dim auth_uri As New Uri(url.ToString)
 
-                                        Dim testRequest As HttpWebRequest = CType(WebRequest.Create(testUri), HttpWebRequest)
+                                        Dim auth_credentials As New NetworkCredential(authorization_array(0), authorization_array(1))
 
-                                        Dim testCredentials As New NetworkCredential(authorization_array(0), authorization_array(1))
+                                        Dim auth_cache As New CredentialCache()
 
-                                        Dim testCache As New CredentialCache()
-
-                                        testCache.Add(testUri, "Basic", testCredentials)
+                                        auth_cache.Add(auth_uri, "Basic", auth_credentials)
 
                                         request.PreAuthenticate = True
 
-                                        request.Credentials = testCache
+                                        request.Credentials = auth_cache
                                 End Select
                             End If
                             response = request.GetResponse()

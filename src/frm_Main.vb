@@ -11,21 +11,21 @@ Partial Public Class frm_Main
     ''' <summary>
     ''' Items in device_list are pipe-separated; fields 1 to 4 are name, identification, MAC address
     ''' and type. Every item needs at least five fields, or the indexing throws. Returns Nothing
-    ''' when k is empty or no name matches.
+    ''' when device_name is empty or no name matches.
     ''' </summary>
-    Private Function FindDeviceByName(ByVal k As String)
+    Private Function FindDeviceByName(ByVal device_name As String)
         Dim s(9) As String
         Dim i As Integer
         Dim select_value As String
 
         select_value = Nothing
-        If k <> "" Then
+        If device_name <> "" Then
             For i = 0 To device_list.Items.Count - 1
                 ' Split returns a new array, so the declared size of s does not limit the field
                 ' count.
                 s = device_list.Items(i).Split("|")
                 ' The name match ignores case, and the first match wins.
-                If s(1).ToUpper = k.ToUpper Then
+                If s(1).ToUpper = device_name.ToUpper Then
                     select_value = s(1)
                     o_device_name_hold.Text = s(1)
                     o_device_identification.Text = s(2)
@@ -143,39 +143,39 @@ Partial Public Class frm_Main
     Private Sub BuildMainMenu()
         Dim mainMenu1 As New MainMenu
         Dim FileMenuItem As New MenuItem("&File")
-        Dim nm As New MenuItem()
+        Dim exit_item As New MenuItem()
         Dim HelpMenuItem As New MenuItem("&Help")
-        Dim ho As New MenuItem()
-        Dim html As New MenuItem()
+        Dim video_item As New MenuItem()
+        Dim support_item As New MenuItem()
         Dim license_info As New MenuItem()
         Dim license_check As New MenuItem()
-        Dim p As New MenuItem()
+        Dim purchase_item As New MenuItem()
 
         Try
-            nm.Text = "E&xit"
-            ho.Text = "&Sass Video"
-            html.Text = "&Support"
+            exit_item.Text = "E&xit"
+            video_item.Text = "&Sass Video"
+            support_item.Text = "&Support"
             license_info.Text = "&License Codes"
             license_check.Text = "Check License Status"
-            p.Text = "&Purchase License"
+            purchase_item.Text = "&Purchase License"
 
-            Dim m1 As Integer = FileMenuItem.MenuItems.Add(nm)
-            Dim m2 As Integer = HelpMenuItem.MenuItems.Add(ho)
-            Dim m3 As Integer = HelpMenuItem.MenuItems.Add(html)
+            FileMenuItem.MenuItems.Add(exit_item)
+            HelpMenuItem.MenuItems.Add(video_item)
+            HelpMenuItem.MenuItems.Add(support_item)
             HelpMenuItem.MenuItems.Add(license_info)
-            Dim m4 As Integer = HelpMenuItem.MenuItems.Add(license_check)
-            Dim m8 As Integer = HelpMenuItem.MenuItems.Add(p)
-            Dim m5 As Integer = mainMenu1.MenuItems.Add(FileMenuItem)
-            Dim m6 As Integer = mainMenu1.MenuItems.Add(HelpMenuItem)
+            HelpMenuItem.MenuItems.Add(license_check)
+            HelpMenuItem.MenuItems.Add(purchase_item)
+            mainMenu1.MenuItems.Add(FileMenuItem)
+            mainMenu1.MenuItems.Add(HelpMenuItem)
 
-            ' Handlers are bound by variable, not by caption: "&Support" (html) opens the .html page,
+            ' Handlers are bound by variable, not by caption: "&Support" opens the .html page,
             ' "&License Codes" the license-codes page and "Check License Status" the licence dialog.
-            AddHandler nm.Click, New EventHandler(AddressOf Me.OnExitMenuClick)
-            AddHandler ho.Click, New EventHandler(AddressOf Me.OnOpenToolClick)
-            AddHandler html.Click, New EventHandler(AddressOf Me.OnWebsiteClick)
-            AddHandler license_info.Click, New EventHandler(AddressOf Me.OnSupportClick)
+            AddHandler exit_item.Click, New EventHandler(AddressOf Me.OnExitMenuClick)
+            AddHandler video_item.Click, New EventHandler(AddressOf Me.OnVideoInstructionsClick)
+            AddHandler support_item.Click, New EventHandler(AddressOf Me.OnWebsiteClick)
+            AddHandler license_info.Click, New EventHandler(AddressOf Me.OnLicenseCodesClick)
             AddHandler license_check.Click, New EventHandler(AddressOf Me.OnLicenseMenuClick)
-            AddHandler p.Click, New EventHandler(AddressOf Me.OnAboutClick)
+            AddHandler purchase_item.Click, New EventHandler(AddressOf Me.OnAboutClick)
 
             ' The menu is attached only after every handler is wired.
             Menu = mainMenu1
@@ -199,7 +199,7 @@ Partial Public Class frm_Main
         End Try
 
     End Sub
-    Private Sub OnOpenToolClick(sender As Object, e As EventArgs)
+    Private Sub OnVideoInstructionsClick(sender As Object, e As EventArgs)
         Dim pathname As String
 
         ' The .url file is opened by its shell association. A missing file fails silently in the
@@ -236,7 +236,7 @@ Partial Public Class frm_Main
 
         End Try
     End Sub
-    Private Sub OnSupportClick(sender As Object, e As EventArgs)
+    Private Sub OnLicenseCodesClick(sender As Object, e As EventArgs)
         Try
             System.Diagnostics.Process.Start("https://www.vendor.example/camera-cli/license-codes.txt")
         Catch ex As Exception
@@ -277,7 +277,7 @@ Partial Public Class frm_Main
         b_save_device.Enabled = True
         b_save_device.BackColor = button_background_updated
     End Sub
-    Private Sub OnSettingsEdited(sender As Object, e As EventArgs) Handles o_mfg_make.SelectedIndexChanged
+    Private Sub OnMakeEdited(sender As Object, e As EventArgs) Handles o_mfg_make.SelectedIndexChanged
         b_save_device.Enabled = True
         b_save_device.BackColor = button_background_updated
     End Sub
