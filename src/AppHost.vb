@@ -18,7 +18,6 @@ Namespace Global.Resources
                 ' One column per slot of add_node_list_record's new row.
                 Public Shared o_node_list As DataGridView = NewGrid(61)
                 Public Shared o_node_commands As DataGridView = NewGrid(node_command_columns.Length, node_command_columns)
-                Public Shared o_finger As DataGridView = NewGrid(2)
                 Public Shared o_device_specification As DataGridView = NewGrid(37)
 
                 ' Each grid keeps its new-row placeholder.

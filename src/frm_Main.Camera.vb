@@ -31,101 +31,91 @@ Partial Public Class frm_Main
             Dim photo_second As String
             Dim photo_am_pm As String
             Dim imageBitMap As Bitmap
-            Dim url_content As String
             If wcr_id.Text <> "" Then
                 snapshot_url = o_camera_url.Text
-                url_content = get_url_content(snapshot_url, StringDecoder.DecodeString(26567))
+                get_url_content(snapshot_url, StringDecoder.DecodeString(26567))
                 imageBitMap = System.Drawing.Bitmap.FromStream(New MemoryStream(webClient.DownloadData(snapshot_url)))
                 o_device_camera_image.Image = imageBitMap
                 o_device_status.Text = StringDecoder.DecodeString(32849)
             Else
                 If device_ip_address <> "" Then
-                    Select Case 1
-                        Case 1
-                            ' Failures in this branch are handled here without a message box. The
-                            ' outer handler and its message box serve only the wcr_id branch and
-                            ' the setup above.
-                            Try
-                                Dim device_make As String
-                                Dim device_model As String
-                                Dim response As HttpWebResponse
+                    ' Failures in this branch are handled here without a message box. The
+                    ' outer handler and its message box serve only the wcr_id branch and
+                    ' the setup above.
+                    Try
+                        Dim response As HttpWebResponse
 
-                                device_make = o_mfg_make.Text
-                                device_model = o_mfg_model.Text
+                        userid = o_ip_userid.Text
+                        password = o_ip_password.Text
+                        snapshot_url = FillCameraPlaceholders(o_camera_url.Text, device_ip_address, userid, password)
+                        response = get_image_stream(snapshot_url)
+                        imageBitMap = System.Drawing.Bitmap.FromStream(response.GetResponseStream())
+                        o_device_camera_image.Image = imageBitMap
+                        ' Closing the response frees its connection for the next request.
+                        response.Close()
 
-                                device_ip_address = o_ip_address.Text
-                                userid = o_ip_userid.Text
-                                password = o_ip_password.Text
-                                snapshot_url = FillCameraPlaceholders(o_camera_url.Text, device_ip_address, userid, password)
-                                response = get_image_stream(snapshot_url)
-                                imageBitMap = System.Drawing.Bitmap.FromStream(response.GetResponseStream())
-                                o_device_camera_image.Image = imageBitMap
-                                ' Closing the response frees its connection for the next request.
-                                response.Close()
+                        photo_datetime = Now
+                        ' A component whose text has one character gets the prefix string,
+                        ' so 7 becomes the prefix plus 7 while 12 stays 12.
+                        If photo_datetime.Month.ToString.Length = 1 Then
+                            photo_month = StringDecoder.DecodeString(20377) & photo_datetime.Month
+                        Else
+                            photo_month = photo_datetime.Month
+                        End If
+                        If photo_datetime.Day.ToString.Length = 1 Then
+                            photo_day = StringDecoder.DecodeString(20377) & photo_datetime.Day
+                        Else
+                            photo_day = photo_datetime.Day
+                        End If
+                        If photo_datetime.Hour.ToString.Length = 1 Then
+                            photo_hour = StringDecoder.DecodeString(20377) & photo_datetime.Hour
+                        Else
+                            photo_hour = photo_datetime.Hour
+                        End If
+                        If photo_datetime.Minute.ToString.Length = 1 Then
+                            photo_minute = StringDecoder.DecodeString(20377) & photo_datetime.Minute
+                        Else
+                            photo_minute = photo_datetime.Minute
+                        End If
+                        If photo_datetime.Second.ToString.Length = 1 Then
+                            photo_second = StringDecoder.DecodeString(20377) & photo_datetime.Second
+                        Else
+                            photo_second = photo_datetime.Second
+                        End If
+                        ' The marker is found in the culture-formatted date text, and if
+                        ' that text lacks it the other marker is used. The hour comes from
+                        ' DateTime.Hour, which runs 0 to 23 regardless of the marker.
+                        If photo_datetime.ToString.ToUpper.IndexOf(StringDecoder.DecodeString(21977)) > -1 Then
+                            photo_am_pm = StringDecoder.DecodeString(21977)
+                        Else
+                            photo_am_pm = StringDecoder.DecodeString(21982)
+                        End If
 
-                                photo_datetime = Now
-                                ' A component whose text has one character gets the prefix string,
-                                ' so 7 becomes the prefix plus 7 while 12 stays 12.
-                                If photo_datetime.Month.ToString.Length = 1 Then
-                                    photo_month = StringDecoder.DecodeString(20377) & photo_datetime.Month
-                                Else
-                                    photo_month = photo_datetime.Month
-                                End If
-                                If photo_datetime.Day.ToString.Length = 1 Then
-                                    photo_day = StringDecoder.DecodeString(20377) & photo_datetime.Day
-                                Else
-                                    photo_day = photo_datetime.Day
-                                End If
-                                If photo_datetime.Hour.ToString.Length = 1 Then
-                                    photo_hour = StringDecoder.DecodeString(20377) & photo_datetime.Hour
-                                Else
-                                    photo_hour = photo_datetime.Hour
-                                End If
-                                If photo_datetime.Minute.ToString.Length = 1 Then
-                                    photo_minute = StringDecoder.DecodeString(20377) & photo_datetime.Minute
-                                Else
-                                    photo_minute = photo_datetime.Minute
-                                End If
-                                If photo_datetime.Second.ToString.Length = 1 Then
-                                    photo_second = StringDecoder.DecodeString(20377) & photo_datetime.Second
-                                Else
-                                    photo_second = photo_datetime.Second
-                                End If
-                                ' The marker is found in the culture-formatted date text, and if
-                                ' that text lacks it the other marker is used. The hour comes from
-                                ' DateTime.Hour, which runs 0 to 23 regardless of the marker.
-                                If photo_datetime.ToString.ToUpper.IndexOf(StringDecoder.DecodeString(21977)) > -1 Then
-                                    photo_am_pm = StringDecoder.DecodeString(21977)
-                                Else
-                                    photo_am_pm = StringDecoder.DecodeString(21982)
-                                End If
+                        ' Name layout is device name, separator, year, month, day, marker,
+                        ' hour, minute, second, then the suffix.
+                        photo_name = o_device_name.Text & StringDecoder.DecodeString(19956) & photo_datetime.Year & photo_month & photo_day & photo_am_pm &
+                                       photo_hour & photo_minute & photo_second & StringDecoder.DecodeString(20814)
 
-                                ' Name layout is device name, separator, year, month, day, marker,
-                                ' hour, minute, second, then the suffix.
-                                photo_name = o_device_name.Text & StringDecoder.DecodeString(19956) & photo_datetime.Year & photo_month & photo_day & photo_am_pm &
-                                               photo_hour & photo_minute & photo_second & StringDecoder.DecodeString(20814)
+                        ' Each string is removed from the whole name, device name
+                        ' included. The first one is the same string joined as the folder
+                        ' separator at the save below.
+                        photo_name = photo_name.Replace(StringDecoder.DecodeString(19922), "")
+                        photo_name = photo_name.Replace(StringDecoder.DecodeString(19256), "")
+                        photo_name = photo_name.Replace(StringDecoder.DecodeString(19959), "")
+                        photo_name = photo_name.Replace(StringDecoder.DecodeString(19962), "")
+                        photo_name = photo_name.Replace(StringDecoder.DecodeString(19894), "")
+                        photo_name = photo_name.Replace(StringDecoder.DecodeString(18777), "")
+                        photo_name = photo_name.Replace(StringDecoder.DecodeString(19907), "")
+                        photo_name = photo_name.Replace(StringDecoder.DecodeString(19879), "")
+                        o_device_camera_image.Image.Save(PRINOFEN_PHOTO_FOLDER & StringDecoder.DecodeString(19922) & photo_name)
 
-                                ' Each string is removed from the whole name, device name
-                                ' included. The first one is the same string joined as the folder
-                                ' separator at the save below.
-                                photo_name = photo_name.Replace(StringDecoder.DecodeString(19922), "")
-                                photo_name = photo_name.Replace(StringDecoder.DecodeString(19256), "")
-                                photo_name = photo_name.Replace(StringDecoder.DecodeString(19959), "")
-                                photo_name = photo_name.Replace(StringDecoder.DecodeString(19962), "")
-                                photo_name = photo_name.Replace(StringDecoder.DecodeString(19894), "")
-                                photo_name = photo_name.Replace(StringDecoder.DecodeString(18777), "")
-                                photo_name = photo_name.Replace(StringDecoder.DecodeString(19907), "")
-                                photo_name = photo_name.Replace(StringDecoder.DecodeString(19879), "")
-                                o_device_camera_image.Image.Save(PRINOFEN_PHOTO_FOLDER & StringDecoder.DecodeString(19922) & photo_name)
-
-                                o_device_status.Text = StringDecoder.DecodeString(32849)
-                            Catch ex As Exception
-                                ' Clearing the picture keeps an earlier photo from showing beside
-                                ' a failed status.
-                                o_device_status.Text = StringDecoder.DecodeString(32885)
-                                o_device_camera_image.Image = Nothing
-                            End Try
-                    End Select
+                        o_device_status.Text = StringDecoder.DecodeString(32849)
+                    Catch ex As Exception
+                        ' Clearing the picture keeps an earlier photo from showing beside
+                        ' a failed status.
+                        o_device_status.Text = StringDecoder.DecodeString(32885)
+                        o_device_camera_image.Image = Nothing
+                    End Try
                 End If
             End If
 
@@ -210,12 +200,9 @@ Partial Public Class frm_Main
     ''' The status file's name: the device name between two hidden strings, cleaned and upper-cased.
     ''' </summary>
     Private Sub SetStatusFileName()
-        Dim transient_xml_filename As String
-
-        transient_xml_filename = StringDecoder.DecodeString(31742) & o_device_name.Text & StringDecoder.DecodeString(29550)
         ' The status file name must be set before RunCommandLine and
         ' CheckLicenseAndSaveStatus, which writes the status under this name.
-        PRINOFEN_STATUS_FILE_NAME = transient_xml_filename
+        PRINOFEN_STATUS_FILE_NAME = StringDecoder.DecodeString(31742) & o_device_name.Text & StringDecoder.DecodeString(29550)
         ' This is the same removal list used for the photo name in FetchCameraPhoto. Keep
         ' both lists in step so a device name is cleaned the same way in both files.
         PRINOFEN_STATUS_FILE_NAME = PRINOFEN_STATUS_FILE_NAME.Replace(StringDecoder.DecodeString(19922), "")
@@ -246,13 +233,7 @@ Partial Public Class frm_Main
             If AppHost.ContentPanel.DeviceDataSet.o_node_commands.Item(0, row_loop).Value <> "" Then
                 If AppHost.ContentPanel.DeviceDataSet.o_node_commands.Item(2, row_loop).Value = o_mfg_make.Text Then
                     If AppHost.ContentPanel.DeviceDataSet.o_node_commands.Item(3, row_loop).Value = o_mfg_model.Text Then
-                        Select Case 1
-                            Case 1
-                                Dim working_data_string As String
-
-                                working_data_string = AppHost.ContentPanel.DeviceDataSet.o_node_commands.Item(5, row_loop).Value
-                                PRINOFEN_NODE_MODE = AppHost.ContentPanel.DeviceDataSet.o_node_commands.Item(5, row_loop).Value
-                        End Select
+                        PRINOFEN_NODE_MODE = AppHost.ContentPanel.DeviceDataSet.o_node_commands.Item(5, row_loop).Value
                         Exit For
                     End If
                 End If

@@ -8,7 +8,6 @@ Partial Public Class frm_Main
         ' Rebuilds the devices file from the grid, encrypting every field. Errors are
         ' logged and never raised to the caller.
         Try
-            Dim m As String = CStr(Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Count)
             ' Written whenever the grid has a row, its new-row placeholder included, so a delete
             ' that leaves no device writes an empty list.
             If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Count > 0 Then
@@ -24,8 +23,6 @@ Partial Public Class frm_Main
                     writeXML.WriteStartAttribute("user_profile_name")
                     writeXML.WriteString(osm_public_variables.USER_PROFILE_NAME)
                     writeXML.WriteEndAttribute()
-                    Dim vd As String
-                    vd = ""
                     Try
                         For y = 0 To Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Count - 1
                             ' Rows with an empty name in column 0 are skipped. A cell whose
@@ -36,7 +33,6 @@ Partial Public Class frm_Main
                                 ' and only logged.
                                 If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list(36, y).Value <> "camera" Then
                                     Try
-                                        vd = vd & Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list(0, y).Value & "" & Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list(10, y).Value & "" & ""
                                         ' Each field is encrypted on its own with the same
                                         ' shared settings. Empty values are encrypted too, so
                                         ' every device element carries all six children.

@@ -43,16 +43,14 @@ Partial Public Class frm_Main
                 End If
 
             Next
-            Dim total_rows As Integer = Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Count
             If match_found = False Then
                 ' Slots 10 and 11 are always empty strings. placeholder1 goes to slot 33, and
                 ' placeholder3 is not placed anywhere.
                 Dim newRow As String() = New String() {device_name, node_name, node_location, command_class, node_reference_id, node_id, node_type_string, node_status_value, node_status_text, device_is_hidden, "", "", node_relationship, node_system_subcategory, last_change_date, last_scan_date, previous_status_value, prefix_string, postfix_string, device_mfg_name, device_mfg_id, device_mfg_product_type, device_mfg_product_id, node_customer_category, node_allow_remote_control, device_image_filename, category_image_filename, node_system_category, userid, password, zwave_interview_status, dashboard_value_display, web_url, placeholder1, node_active_alert, index_string, cloud_update_flag, offline_flag, send_alert, pending_command, default_value, command_set_parameter_1, command_set_parameter_2, command_set_parameter_3, command_set_parameter_4, command_set_parameter_5, access_token, mfg_make, mfg_model, unique_id, category_enabled, device_enabled, motion_sensitivity, instance_id, scan_delay, pre_search_value, post_search_value, number_value, system_type, record_status_data, record_other_data}
-                Dim q2 = Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Add(newRow)
+                Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Add(newRow)
                 ' Adds the new name to the Device ID list; on Save it is the panel's name text.
-                Dim rt2 = Resources.AppHost.ContentPanel.DeviceInfoPanel.o_device_name.Items.Add(device_name)
+                Resources.AppHost.ContentPanel.DeviceInfoPanel.o_device_name.Items.Add(device_name)
             End If
-            Dim total_rows2 As Integer = Resources.AppHost.ContentPanel.DeviceDataSet.o_node_list.Rows.Count
         Catch ex As Exception
             ' The exception is logged, not rethrown, so cells written before the failure keep
             ' their new values.
@@ -122,10 +120,6 @@ Partial Public Class frm_Main
         Dim retries_completed As Integer
         Dim last_retry_completed As Integer
 
-        ' Reads row 0, column 1 of o_finger outside the Try, so o_finger must have that cell or
-        ' this method throws before anything loads.
-        Dim selected_device_name As String = Resources.AppHost.ContentPanel.DeviceDataSet.o_finger.Item(1, 0).Value
-
         ' The selected name is set aside while the file loads, so that add_node_list_record adds
         ' every device instead of updating the selected device's row with the panel's values.
         Dim selected_name As String = o_device_name_selected.Text
@@ -158,16 +152,16 @@ Partial Public Class frm_Main
                             ' from: ip_address to node_id (5), logon_userid to mfg_make (47),
                             ' logon_password to mfg_model (48), server_url_path to userid (28) and
                             ' image_argument to password (29). NODE_NAME is not written.
-                            If node.ChildNodes.Item(j).Name.ToString = "device_name" Then device_name = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
-                            If node.ChildNodes.Item(j).Name.ToString = "NODE_NAME" Then command_class = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
-                            If node.ChildNodes.Item(j).Name.ToString = "ip_address" Then node_id = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
-                            If node.ChildNodes.Item(j).Name.ToString = "logon_userid" Then mfg_make = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
-                            If node.ChildNodes.Item(j).Name.ToString = "logon_password" Then mfg_model = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
+                            If node.ChildNodes.Item(j).Name = "device_name" Then device_name = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
+                            If node.ChildNodes.Item(j).Name = "NODE_NAME" Then command_class = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
+                            If node.ChildNodes.Item(j).Name = "ip_address" Then node_id = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
+                            If node.ChildNodes.Item(j).Name = "logon_userid" Then mfg_make = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
+                            If node.ChildNodes.Item(j).Name = "logon_password" Then mfg_model = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
                             ' userid and password are reset for each device, so a device without
                             ' these elements gets empty ones; the remaining outer fields are passed
                             ' as Nothing.
-                            If node.ChildNodes.Item(j).Name.ToString = "server_url_path" Then userid = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
-                            If node.ChildNodes.Item(j).Name.ToString = "image_argument" Then password = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
+                            If node.ChildNodes.Item(j).Name = "server_url_path" Then userid = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
+                            If node.ChildNodes.Item(j).Name = "image_argument" Then password = RijndaelSimple.Decrypt(node.ChildNodes.Item(j).InnerText, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
                         Next
                         add_node_list_record(device_name, node_name, node_location, command_class, node_reference_id, node_id, node_type_string, node_status_value, node_status_text, device_is_hidden, "", "", node_relationship, node_system_subcategory, last_change_date, last_scan_date, previous_status_value, prefix_string, postfix_string, device_mfg_name, device_mfg_id, device_mfg_product_type, device_mfg_product_id, node_customer_category, node_allow_remote_control, device_image_filename, category_image_filename, node_system_category, userid, password, zwave_interview_status, "", web_url, placeholder3, node_active_alert, index_string, cloud_update_flag, offline_flag, send_alert, pending_command, default_value, command_set_parameter_1, command_set_parameter_2, command_set_parameter_3, command_set_parameter_4, command_set_parameter_5, access_token, mfg_make, mfg_model, unique_id, category_enabled, device_enabled, motion_sensitivity, instance_id, scan_delay, pre_search_value, post_search_value, number_value, system_type, record_status_data, record_other_data)
                     End If

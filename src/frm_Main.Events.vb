@@ -19,8 +19,7 @@ Partial Public Class frm_Main
     End Sub
 
     Private Sub SaveSnapshot_Click(sender As Object, e As EventArgs) Handles o_device_camera_image.Click
-        Dim sNewFile As String = PRINOFEN_TEMP_FOLDER & Now.Year & Now.Hour & Now.Minute & Now.Second & Now.Millisecond & ".jpg"
-        sNewFile = Application.StartupPath & IO.Path.DirectorySeparatorChar & "default.jpg"
+        Dim sNewFile As String = Application.StartupPath & IO.Path.DirectorySeparatorChar & "default.jpg"
         ' Does nothing while the picture box holds no image; each click overwrites the same
         ' default.jpg beside the executable.
         If o_device_camera_image.Image Is Nothing Then Exit Sub

@@ -23,9 +23,7 @@ Partial Public Class frm_Main
         PRINOFEN_XML_FILE = "settings.xml"
         PRINOFEN_XML_DEVICES = "cameras.xml"
         PRINOFEN_PHOTO_FOLDER = Path.Combine(APPLICATION_XML_FILE_PATH, "photos") & Path.DirectorySeparatorChar
-        PRINOFEN_TEMP_FOLDER = Path.Combine(APPLICATION_XML_FILE_PATH, "temp") & Path.DirectorySeparatorChar
         Directory.CreateDirectory(PRINOFEN_PHOTO_FOLDER)
-        Directory.CreateDirectory(PRINOFEN_TEMP_FOLDER)
 
         For Each arg As String In Environment.GetCommandLineArgs()
             If arg.ToLower.StartsWith("-devicename:") Then device_name = arg.Substring(12).Trim(""""c)

@@ -19,7 +19,7 @@ Partial Public Class frm_Main
         Dim urlResponse As String
         Dim request As HttpWebRequest
         Dim response As HttpWebResponse
-        Dim authorization_array(99) As String
+        Dim authorization_array As String()
 
         If LOG_LEVEL.ToUpper = "DEBUG" Then log("", "Get URL Content")
         Application.DoEvents()
@@ -31,12 +31,12 @@ Partial Public Class frm_Main
                     Dim rest_auth As String = ""
                     If url.ToString.ToUpper.IndexOf("TOKEN=") > -1 Then
                         rest_auth = url
-                        rest_auth = rest_auth.Substring(rest_auth.ToString.ToUpper.IndexOf("TOKEN=") + 6)
+                        rest_auth = rest_auth.Substring(rest_auth.ToUpper.IndexOf("TOKEN=") + 6)
                         ' If "/CV" or "&" is missing, IndexOf returns -1 and Substring throws, so
                         ' the outer Catch logs the error and returns "Error ".
-                        rest_auth = rest_auth.Substring(0, rest_auth.ToString.ToUpper.IndexOf("/CV"))
+                        rest_auth = rest_auth.Substring(0, rest_auth.ToUpper.IndexOf("/CV"))
                         rest_auth = rest_auth.Replace("/", "")
-                        rest_auth = rest_auth.Substring(0, rest_auth.ToString.ToUpper.IndexOf("&"))
+                        rest_auth = rest_auth.Substring(0, rest_auth.ToUpper.IndexOf("&"))
                         url = New Uri(url).Scheme & "://" & url.Substring(url.ToString.ToUpper.IndexOf("/CV") + 1)
                     End If
 

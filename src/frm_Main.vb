@@ -14,15 +14,13 @@ Partial Public Class frm_Main
     ''' when device_name is empty or no name matches.
     ''' </summary>
     Private Function FindDeviceByName(ByVal device_name As String)
-        Dim s(9) As String
+        Dim s As String()
         Dim i As Integer
         Dim select_value As String
 
         select_value = Nothing
         If device_name <> "" Then
             For i = 0 To device_list.Items.Count - 1
-                ' Split returns a new array, so the declared size of s does not limit the field
-                ' count.
                 s = device_list.Items(i).Split("|")
                 ' The name match ignores case, and the first match wins.
                 If s(1).ToUpper = device_name.ToUpper Then
@@ -45,7 +43,7 @@ Partial Public Class frm_Main
     Private Function GetSelectedCommand()
         Dim i As Integer
 
-        Dim cs(9) As String
+        Dim cs As String()
         Dim line As String
 
         line = ""
@@ -67,15 +65,15 @@ Partial Public Class frm_Main
 
         ' The match also fills the hidden device fields. The buttons below are enabled even when
         ' no name matches.
-        Dim s As Object = FindDeviceByName(o_device_name.Text)
+        FindDeviceByName(o_device_name.Text)
         LoadDeviceCommands()
         b_copy_command.Enabled = True
         b_test_command.Enabled = True
         b_get_photo.Enabled = True
     End Sub
     Private Sub LoadDeviceCommands()
-        Dim s(9) As String
-        Dim c(9) As String
+        Dim s As String()
+        Dim c As String()
 
         Dim command_name As String
         Dim command_line As String
@@ -83,7 +81,6 @@ Partial Public Class frm_Main
         Dim found_sw As Integer
 
         Dim i As Integer
-        Dim i1 As Integer
 
         ' Any exception is swallowed. A failure after the Clears below leaves o_command and
         ' o_command_list partly or fully empty.
@@ -126,10 +123,10 @@ Partial Public Class frm_Main
                         End If
 
                         If found_sw = -1 Then
-                            i1 = o_command.Items.Add(s(0))
+                            o_command.Items.Add(s(0))
                             ' o_command_list keeps the full line so GetSelectedCommand can find it
                             ' later by name.
-                            i1 = o_command_list.Items.Add(CType(s(0) + "|" + s(1), String))
+                            o_command_list.Items.Add(s(0) + "|" + s(1))
                         End If
                     End If
                 End If
@@ -244,10 +241,8 @@ Partial Public Class frm_Main
         End Try
     End Sub
     Private Sub OnAboutClick(sender As Object, e As EventArgs)
-        Dim dialogresult As DialogResult
-
         Try
-            dialogresult = AboutForm.ShowDialog()
+            AboutForm.ShowDialog()
         Catch ex As Exception
 
         End Try
@@ -444,7 +439,6 @@ Partial Public Class frm_Main
             If DeviceDataSet.o_node_commands(0, r).Value <> "" Then
                 If DeviceDataSet.o_node_commands(2, r).Value = o_mfg_make.Text Then
                     If DeviceDataSet.o_node_commands(3, r).Value = o_mfg_model.Text Then
-                        Dim model_description As String = DeviceDataSet.o_node_commands(4, r).Value & " - " & DeviceDataSet.o_node_commands(18, r).Value
                         o_mfg_model_selected.Text = DeviceDataSet.o_node_commands(1, r).Value
                     End If
                 End If
