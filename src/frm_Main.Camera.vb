@@ -228,12 +228,12 @@ Partial Public Class frm_Main
         End If
 
         ' The first row with a non-empty key whose make and model equal the current selection
-        ' supplies the node mode from column 5.
+        ' supplies the node mode.
         For row_loop = 0 To AppHost.ContentPanel.DeviceDataSet.o_node_commands.Rows.Count - 1
-            If AppHost.ContentPanel.DeviceDataSet.o_node_commands.Item(0, row_loop).Value <> "" Then
-                If AppHost.ContentPanel.DeviceDataSet.o_node_commands.Item(2, row_loop).Value = o_mfg_make.Text Then
-                    If AppHost.ContentPanel.DeviceDataSet.o_node_commands.Item(3, row_loop).Value = o_mfg_model.Text Then
-                        PRINOFEN_NODE_MODE = AppHost.ContentPanel.DeviceDataSet.o_node_commands.Item(5, row_loop).Value
+            If AppHost.ContentPanel.DeviceDataSet.o_node_commands.Item("key", row_loop).Value <> "" Then
+                If AppHost.ContentPanel.DeviceDataSet.o_node_commands.Item("make", row_loop).Value = o_mfg_make.Text Then
+                    If AppHost.ContentPanel.DeviceDataSet.o_node_commands.Item("model", row_loop).Value = o_mfg_model.Text Then
+                        PRINOFEN_NODE_MODE = AppHost.ContentPanel.DeviceDataSet.o_node_commands.Item("node_mode", row_loop).Value
                         Exit For
                     End If
                 End If

@@ -184,25 +184,25 @@ Partial Public Class frm_Main
     End Sub
 
     ''' <summary>
-    ''' Collects each distinct make from column 2 of rows whose column 1 is "Get Cameras List",
-    ''' ignoring rows with an empty column 0. The list is not cleared first, so repeated calls
+    ''' Collects each distinct make of rows whose activity is "Get Cameras List",
+    ''' ignoring rows with an empty key. The list is not cleared first, so repeated calls
     ''' add only makes not already present.
     ''' </summary>
     Private Sub LoadMakeItems()
         For x = 0 To Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands.Rows.Count - 1
-            If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands(0, x).Value <> "" Then
-                If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands(1, x).Value = "Get Cameras List" Then
+            If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands("key", x).Value <> "" Then
+                If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands("activity", x).Value = "Get Cameras List" Then
                     Dim y As Integer
                     y = 0
                     For z = 0 To o_mfg_make.Items.Count - 1
-                        If o_mfg_make.Items(z) = Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands(2, x).Value Then
+                        If o_mfg_make.Items(z) = Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands("make", x).Value Then
                             y = -1
                             Exit For
                         End If
                     Next z
                     ' y stays 0 when no existing item matched and becomes -1 on a match.
                     If y = 0 Then
-                        o_mfg_make.Items.Add(Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands(2, x).Value)
+                        o_mfg_make.Items.Add(Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands("make", x).Value)
                     End If
                 End If
             End If
@@ -211,25 +211,25 @@ Partial Public Class frm_Main
 
     ''' <summary>
     ''' Runs on each make change. The model list and text are cleared first, then filled with
-    ''' distinct models from column 3 of command rows whose column 2 equals the chosen make.
+    ''' distinct models of command rows whose make equals the chosen make.
     ''' </summary>
     Private Sub LoadModelItems(sender As System.Object, e As System.EventArgs) Handles o_mfg_make.SelectedIndexChanged
         o_mfg_model.Items.Clear()
         o_mfg_model.Text = ""
         For x = 0 To Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands.Rows.Count - 1
-            If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands(0, x).Value <> "" Then
-                If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands(1, x).Value = "Get Cameras List" Then
-                    If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands(2, x).Value = o_mfg_make.Text Then
+            If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands("key", x).Value <> "" Then
+                If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands("activity", x).Value = "Get Cameras List" Then
+                    If Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands("make", x).Value = o_mfg_make.Text Then
                         Dim y As Integer
                         y = 0
                         For z = 0 To o_mfg_model.Items.Count - 1
-                            If o_mfg_model.Items(z) = Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands(3, x).Value Then
+                            If o_mfg_model.Items(z) = Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands("model", x).Value Then
                                 y = -1
                                 Exit For
                             End If
                         Next z
                         If y = 0 Then
-                            o_mfg_model.Items.Add(Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands(3, x).Value)
+                            o_mfg_model.Items.Add(Resources.AppHost.ContentPanel.DeviceDataSet.o_node_commands("model", x).Value)
                         End If
                     End If
                 End If

@@ -433,13 +433,13 @@ Partial Public Class frm_Main
             o_command_line.Text = ""
             o_device_status.Text = ""
         End If
-        ' Rows match on make (column 2) and model (column 3). Rows with an empty column 0 are
+        ' Rows match on make and model. Rows with an empty key are
         ' ignored. There is no Exit For, so the last matching row sets o_mfg_model_selected.
         For r = 0 To DeviceDataSet.o_node_commands.Rows.Count - 1
-            If DeviceDataSet.o_node_commands(0, r).Value <> "" Then
-                If DeviceDataSet.o_node_commands(2, r).Value = o_mfg_make.Text Then
-                    If DeviceDataSet.o_node_commands(3, r).Value = o_mfg_model.Text Then
-                        o_mfg_model_selected.Text = DeviceDataSet.o_node_commands(1, r).Value
+            If DeviceDataSet.o_node_commands("key", r).Value <> "" Then
+                If DeviceDataSet.o_node_commands("make", r).Value = o_mfg_make.Text Then
+                    If DeviceDataSet.o_node_commands("model", r).Value = o_mfg_model.Text Then
+                        o_mfg_model_selected.Text = DeviceDataSet.o_node_commands("activity", r).Value
                     End If
                 End If
             End If

@@ -45,8 +45,8 @@ Public Class osm_general1
     ' The row of that make, model and activity; -1 when there is none.
     Private Shared Function find_node_command(ByVal make As String, ByVal model As String, ByVal activity As String) As Integer
         For r = 0 To DeviceDataSet.o_node_commands.Rows.Count - 1
-            If DeviceDataSet.o_node_commands(0, r).Value <> "" And DeviceDataSet.o_node_commands(1, r).Value = activity And
-               DeviceDataSet.o_node_commands(2, r).Value = make And DeviceDataSet.o_node_commands(3, r).Value = model Then
+            If DeviceDataSet.o_node_commands("key", r).Value <> "" And DeviceDataSet.o_node_commands("activity", r).Value = activity And
+               DeviceDataSet.o_node_commands("make", r).Value = make And DeviceDataSet.o_node_commands("model", r).Value = model Then
                 Return r
             End If
         Next
@@ -62,9 +62,9 @@ Public Class osm_general1
         command_line = ""
         command_options = ""
         If r > -1 Then
-            command_name = DeviceDataSet.o_node_commands(6, r).Value
-            command_line = DeviceDataSet.o_node_commands(7, r).Value
-            command_options = DeviceDataSet.o_node_commands(8, r).Value
+            command_name = DeviceDataSet.o_node_commands("command_name", r).Value
+            command_line = DeviceDataSet.o_node_commands("command_line", r).Value
+            command_options = DeviceDataSet.o_node_commands("command_options", r).Value
         End If
     End Sub
 
